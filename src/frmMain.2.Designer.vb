@@ -1,0 +1,62 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStripMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents grpMainSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents StatusStripMain As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToolStripProgressBar As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents lblPartnumberTxt As System.Windows.Forms.Label
+    Friend WithEvents grpInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents lblPartnumberResult As System.Windows.Forms.Label
+    Friend WithEvents lblSoftwareVersionTxt As System.Windows.Forms.Label
+    Friend WithEvents lblUnitIDTxt As System.Windows.Forms.Label
+    Friend WithEvents lblSoftwareVersionResult As System.Windows.Forms.Label
+    Friend WithEvents lblUnitIDResult As System.Windows.Forms.Label
+    Friend WithEvents VersionToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ConnectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SendDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ComPortToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ComPortToolStripComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SerialPort As System.IO.Ports.SerialPort
+    Friend WithEvents TimerRX As System.Windows.Forms.Timer
+    Friend WithEvents TimerRXTX As System.Windows.Forms.Timer
+    Friend WithEvents AutomaticComPortDetectionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LanguageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DanishToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EnglishToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TimerClose As System.Windows.Forms.Timer
+    Friend WithEvents SpaceToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents OpdaterComportListeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SystemToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chkPCBVersion As System.Windows.Forms.CheckBox
+    Friend WithEvents lblPCBVersion As System.Windows.Forms.Label
+    Friend WithEvents lblMaxOutput As System.Windows.Forms.Label
+    Friend WithEvents lblRpm As System.Windows.Forms.Label
+    Friend WithEvents lblEngineLoad As System.Windows.Forms.Label
+    Friend WithEvents lblECOSpeeder As System.Windows.Forms.Label
+    Friend WithEvents txtRpm As System.Windows.Forms.TextBox
+    Friend WithEvents txtEngineLoadMin As System.Windows.Forms.TextBox
+    Friend WithEvents txtECOSpeeder As System.Windows.Forms.TextBox
+    Friend WithEvents txtMaxOutput As System.Windows.Forms.TextBox
+    Friend WithEvents txtEngineLoadMax As System.Windows.Forms.TextBox
+    Friend WithEvents lblCutOffSpeed As System.Windows.Forms.Label
+    Friend WithEvents txtCutOffSpeed As System.Windows.Forms.TextBox
+    Friend WithEvents OpenFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveFileAsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblMaxOutputProcent As System.Windows.Forms.Label
+    Friend WithEvents lblMaxSpeederOutputProcent As System.Windows.Forms.Label
+    Friend WithEvents txtMaxKmh1 As System.Windows.Forms.TextBox
+    Friend WithEvents chkMaxKmh1 As System.Windows.Forms.CheckBox
+    Friend WithEvents cmb_0xB0 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_0xB0 As System.Windows.Forms.Label
+    Friend WithEvents lblUnits As System.Windows.Forms.Label
+    Friend WithEvents chkUnits As System.Windows.Forms.CheckBox
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents BindingSource1 As System.Windows.Forms.BindingSource
+    Friend WithEvents cmb_0xDE As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_0xDE As System.Windows.Forms.Label
+
+End Class
