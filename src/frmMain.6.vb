@@ -28,9 +28,10 @@ Partial Public Class frmMain
 
                     ComPortName = device("Name")
                     Try
-                        ' String.Contains is case-sensitive. A device with no Name throws here and
-                        ' the empty Catch skips it.
-                        If device("Name").Contains("COM") Then
+                        ' String.Contains is case-sensitive. Under Mono the port names are device
+                        ' paths such as /dev/ttyUSB0, not COMn. A device with no Name throws here
+                        ' and the empty Catch skips it.
+                        If device("Name").Contains("COM") Or device("Name").Contains("/dev/tty") Then
                             ComPortToolStripComboBox.Items.Add(device("Name"))
                             COMPort = COMPort + 1
                         End If
