@@ -256,6 +256,35 @@ Partial Public Class frmMain
         End If
     End Function
 
+    ''' <summary>
+    ''' Collects the error text that ErrorProvider1 holds for every control of the form into
+    ''' strErrorList. Shows them in one message and returns False when there are any.
+    ''' </summary>
+    Function checkForm() As Boolean
+        strErrorList = ""
+        collectErrors(Me)
+        If strErrorList = "" Then
+            Return True
+        End If
+
+        Select Case System.Threading.Thread.CurrentThread.CurrentUICulture.Name
+            Case "da", "da-DK"
+                MsgBox(strErrorList, MsgBoxStyle.Critical, "Fejl")
+            Case Else
+                MsgBox(strErrorList, MsgBoxStyle.Critical, "Error")
+        End Select
+        Return False
+    End Function
+
+    Private Sub collectErrors(ByVal parent As Control)
+        For Each ctrl As Control In parent.Controls
+            If ErrorProvider1.GetError(ctrl) <> "" Then
+                strErrorList = strErrorList & ErrorProvider1.GetError(ctrl) & vbCrLf
+            End If
+            collectErrors(ctrl)
+        Next
+    End Sub
+
     Private Sub txtRpm_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtRpm.Validating, txtRpmAux1.Validating, txtRpmAux2.Validating
         checkEmptyField(sender)
     End Sub
