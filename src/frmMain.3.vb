@@ -278,7 +278,10 @@ Partial Public Class frmMain
 
     Private Sub collectErrors(ByVal parent As Control)
         For Each ctrl As Control In parent.Controls
-            If ErrorProvider1.GetError(ctrl) <> "" Then
+            ' Only text boxes are given errors. Mono's GetError adds an icon window beside each
+            ' control it is asked about, so asking the others would make the walk meet its own
+            ' windows (and throw for a tab page, whose parent takes only pages).
+            If TypeOf ctrl Is TextBox AndAlso ErrorProvider1.GetError(ctrl) <> "" Then
                 strErrorList = strErrorList & ErrorProvider1.GetError(ctrl) & vbCrLf
             End If
             collectErrors(ctrl)
