@@ -480,8 +480,8 @@ Partial Public Class frmMain
         k = My.Computer.Registry.CurrentUser.OpenSubKey("Software\LP\ECEDSM", True)
 
 
-        ' The count is reset only on timeout. After a successful handshake it keeps its value, so
-        ' the next connect gets fewer ticks.
+        ' The count is reset on timeout and after a successful handshake, so every connect gets
+        ' five ticks.
         EnableCounter = EnableCounter + 1
         If EnableCounter = 5 Then
             TimerRX.Enabled = False
@@ -514,6 +514,7 @@ Partial Public Class frmMain
             ' connect. That is why this key is opened writable.
             k.SetValue("Settings", REGbaudrate)
             TimerRX.Enabled = False
+            EnableCounter = 0
 
             ' Requests the configuration block. TimerRXTX waits one interval before rxSub reads
             ' it.

@@ -99,9 +99,9 @@ Partial Public Class frmMain
                 ComPortToolStripComboBox.Items.Add(sPort)
             Next
 
-            ' initReg writes "Com" and this reads "COM". Registry value names are
-            ' case-insensitive, so both name the same value.
-            ComPortToolStripComboBox.SelectedItem = SetKey.GetValue("COM")
+            ' initReg and ComPortToolStripComboBox_LostFocus write "Com". Mono's registry value
+            ' names are case-sensitive, so it is read under that same name.
+            ComPortToolStripComboBox.SelectedItem = SetKey.GetValue("Com")
 
             If ComPortToolStripComboBox.SelectedItem = "" AndAlso ComPortToolStripComboBox.Items.Count > 0 Then
                 ComPortToolStripComboBox.SelectedIndex = 0
