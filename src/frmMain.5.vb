@@ -508,7 +508,8 @@ Partial Public Class frmMain
 
         ' ReadExisting empties the receive buffer. The reply counts only if the whole buffer
         ' equals "lppp" at this tick, so a reply split across ticks or with extra bytes is missed.
-        If SerialPort.ReadExisting = "lppp" Then
+        ' Mono's ReadExisting waits for a byte when none is buffered, so it is only asked then.
+        If SerialPort.BytesToRead > 0 AndAlso SerialPort.ReadExisting = "lppp" Then
             REGbaudrate = SerialPort.BaudRate
             ' Stores the baud rate that got a handshake, and openComPort reads it on the next
             ' connect. That is why this key is opened writable.

@@ -1,4 +1,5 @@
 Imports System.Globalization
+Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms
 Imports Microsoft.Win32
@@ -8,7 +9,7 @@ Imports Xunit
 
 ''' <summary>
 ''' Starts the main form as the program does (its default instance, shown so that Load and Shown
-''' run), pumps its messages, and closes every message box it shows, keeping their titles.
+''' run), pumps its messages, and closes every message box it shows, keeping the titles of those shown after the start.
 ''' </summary>
 Public Class FormDriver
     Implements IDisposable
@@ -25,15 +26,28 @@ Public Class FormDriver
         Global.com.solnonor.ecedsm.My.MyProject.Forms.frmMain = Nothing
         Global.com.solnonor.ecedsm.My.MyProject.Forms.frmMain.Show()
         Pump(300)
+        Titles.Clear()
         Return Global.com.solnonor.ecedsm.My.MyProject.Forms.frmMain
     End Function
 
     Protected Shared Sub Pump(ByVal milliseconds As Integer)
+        PumpUntil(Function() False, milliseconds)
+    End Sub
+
+    Protected Shared Function PumpUntil(ByVal condition As Func(Of Boolean), ByVal milliseconds As Integer) As Boolean
         Dim watch As Stopwatch = Stopwatch.StartNew()
-        While watch.ElapsedMilliseconds < milliseconds
+        While Not condition() AndAlso watch.ElapsedMilliseconds < milliseconds
             Application.DoEvents()
             Thread.Sleep(10)
         End While
+        Return condition()
+    End Function
+
+    ''' <summary>
+    ''' Raises a control's event the way WinForms does, through its protected On... method.
+    ''' </summary>
+    Protected Shared Sub Raise(ByVal target As Object, ByVal onMethod As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(onMethod, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
     End Sub
 
     Protected Shared Function Setting(ByVal name As String) As Object
