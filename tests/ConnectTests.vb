@@ -16,20 +16,10 @@ Public Class ConnectTests
             Assert.True(Connect(frm))
 
             Assert.Empty(Titles)
-            Assert.Equal("1500", frm.txtRpm.Text)
-            Assert.Equal("50", frm.txtMaxOutput.Text)
-            Assert.Equal("33", frm.txtECOSpeeder.Text)
-            Assert.Equal("20", frm.txtEngineLoadMin.Text)
-            Assert.Equal("80", frm.txtEngineLoadMax.Text)
-            Assert.Equal("60", frm.txtCutOffSpeed.Text)
-            Assert.Equal("90", frm.txtMaxKmh1.Text)
-            Assert.Equal("60", frm.txtMaxKmh2.Text)
-            Assert.Equal("1000", frm.txtRpmAux1.Text)
-            Assert.True(frm.chkActivateAux1.Checked)
+            TestUnit.AssertFormShowsMemory(frm)
             Assert.Equal("2", frm.lblUnitIDResult.Text)
             Assert.Equal("3", frm.lblSoftwareVersionResult.Text)
             Assert.Equal("1700200", frm.lblPartnumberResult.Text)
-            Assert.True(frm.chkECOActivateForm.Enabled)
         End Using
     End Sub
 
@@ -48,7 +38,7 @@ Public Class ConnectTests
             Assert.Equal(New Byte() {&H19, 0}, image.Skip(117).Take(2).ToArray())
             frm.txtRpm.Text = ""
             Assert.True(Connect(frm))
-            Assert.Equal("", String.Join(",", Titles))
+            Assert.Empty(Titles)
             Assert.Equal("1600", frm.txtRpm.Text)
         End Using
     End Sub

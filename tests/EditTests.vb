@@ -1,5 +1,4 @@
 Imports System.ComponentModel
-Imports System.IO
 Imports Xunit
 
 Public Class EditTests
@@ -8,12 +7,7 @@ Public Class EditTests
     <Fact>
     Public Sub UntickingLocksTheGroupsOnlyWhenTheFormHasNoErrors()
         Dim frm As frmMain = StartForm()
-        Dim eco As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".eco")
-        Dim lines As New List(Of String) From {"[type]", "type=x200ECO", "[ECruiseValues]"}
-        Dim memory() As Byte = TestUnit.Memory()
-        lines.AddRange(Enumerable.Range(0, 200).Select(Function(i) i & "=" & memory(i)))
-        File.WriteAllLines(eco, lines)
-        frm.getConfigFile(eco)
+        frm.getConfigFile(TestUnit.WriteEco("a.eco", "x200ECO", 200))
 
         frm.chkECOActivateForm.Checked = True
         Assert.True(frm.grpMainSettings.Enabled AndAlso frm.grpAux1.Enabled AndAlso frm.grpStartup.Enabled)

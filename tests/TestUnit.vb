@@ -1,4 +1,5 @@
 Imports System.IO
+Imports Xunit
 
 ''' <summary>
 ''' Joins a program to a pseudo-terminal at /dev/ttyUSB0 through socat, as stubs/start-unit.sh does:
@@ -44,6 +45,40 @@ Public Class TestUnit
         Next
         Return bytes
     End Function
+
+    ''' <summary>
+    ''' Writes the memory as an .eco file of the given type with its first count bytes.
+    ''' </summary>
+    Public Shared Function WriteEco(ByVal name As String, ByVal type As String, ByVal count As Integer) As String
+        Dim eco As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName, name)
+        Dim lines As New List(Of String) From {"[type]", "type=" & type, "[ECruiseValues]"}
+        lines.AddRange(Memory().Take(count).Select(Function(value, i) i & "=" & value))
+        lines.AddRange({"[EcoValues]", "EcoRpm=1500", "EcoLoadMax=80", "EcoLoadMin=20"})
+        File.WriteAllLines(eco, lines)
+        Return eco
+    End Function
+
+    ''' <summary>
+    ''' The fields that the memory gives, as the form shows them.
+    ''' </summary>
+    Public Shared Sub AssertFormShowsMemory(ByVal frm As frmMain)
+        Assert.Equal("1500", frm.txtRpm.Text)
+        Assert.Equal("50", frm.txtMaxOutput.Text)
+        Assert.Equal("33", frm.txtECOSpeeder.Text)
+        Assert.Equal("20", frm.txtEngineLoadMin.Text)
+        Assert.Equal("80", frm.txtEngineLoadMax.Text)
+        Assert.Equal("60", frm.txtCutOffSpeed.Text)
+        Assert.Equal("90", frm.txtMaxKmh1.Text)
+        Assert.Equal("60", frm.txtMaxKmh2.Text)
+        Assert.Equal("1000", frm.txtRpmAux1.Text)
+        Assert.True(frm.chkMaxKmh1.Checked)
+        Assert.True(frm.chkMaxKmh2.Checked)
+        Assert.True(frm.chkActivateAux1.Checked)
+        Assert.False(frm.chkStartup.Checked)
+        Assert.Equal("Input 3", frm.cmb_0xB0.Text)
+        Assert.Equal("Input 2", frm.cmb_0xDE.Text)
+        Assert.True(frm.chkECOActivateForm.Enabled)
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         socat.Kill()
