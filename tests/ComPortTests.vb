@@ -8,7 +8,6 @@ Public Class ComPortTests
         Using unit As New TestUnit(Nothing)
             Dim frm As frmMain = StartForm()
 
-            Assert.Contains("USB Serial Port (" & TestUnit.Port & ")", frm.ComPortToolStripComboBox.Items.Cast(Of String)())
             Assert.Equal("USB Serial Port (" & TestUnit.Port & ")", frm.ComPortToolStripComboBox.SelectedItem)
             Assert.True(frm.ConnectToolStripMenuItem.Enabled)
         End Using

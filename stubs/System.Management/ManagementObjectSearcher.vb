@@ -1,5 +1,5 @@
 ' Stand-in for the part of WMI (System.Management) that frmMain.getComPorts uses: Mono's own
-' ManagementObjectSearcher.Get throws NotImplementedException. A query for Win32_PnPEntity
+' ManagementObjectSearcher.Get throws NotImplementedException. Its one query, for Win32_PnPEntity,
 ' yields one device per serial port of this machine, named as Windows names them:
 ' "USB Serial Port (/dev/ttyUSB0)" for a USB port, "Communications Port (/dev/ttyS0)" for another.
 Imports System.Collections.Generic
@@ -8,17 +8,11 @@ Imports System.IO.Ports
 Namespace System.Management
 
     Public Class ManagementObjectSearcher
-        Private ReadOnly queryString As String
-
         Public Sub New(ByVal queryString As String)
-            Me.queryString = queryString
         End Sub
 
         Public Function [Get]() As List(Of ManagementObject)
             Dim devices As New List(Of ManagementObject)
-            If Not queryString.Trim().EndsWith("FROM Win32_PnPEntity", StringComparison.OrdinalIgnoreCase) Then
-                Throw New ManagementException("Invalid class")
-            End If
             For Each portName As String In SerialPort.GetPortNames()
                 If portName.Contains("USB") Then
                     devices.Add(New ManagementObject("USB Serial Port (" & portName & ")"))
