@@ -66,7 +66,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub ComPortToolStripComboBox_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComPortToolStripComboBox.LostFocus
+    Private Sub ComPortToolStripComboBox_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComPortToolStripComboBox.LostFocus, ComPortToolStripComboBox.DropDownClosed
         ' In automatic mode a manual port choice is not saved.
         If AutomaticComPortDetectionToolStripMenuItem.CheckState = CheckState.Checked Then
             Exit Sub

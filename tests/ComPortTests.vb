@@ -23,7 +23,7 @@ Public Class ComPortTests
             Assert.DoesNotContain(frm.ComPortToolStripComboBox.Items.Cast(Of String)(), Function(item) item.Contains("("))
 
             frm.ComPortToolStripComboBox.SelectedItem = TestUnit.Port
-            Raise(frm.ComPortToolStripComboBox, "OnLostFocus", EventArgs.Empty)
+            Raise(frm.ComPortToolStripComboBox, "OnDropDownClosed", EventArgs.Empty)
             Assert.Equal(TestUnit.Port, Setting("Com"))
 
             frm.ComPortToolStripComboBox.SelectedIndex = -1
