@@ -221,6 +221,9 @@ Partial Public Class frmMain
         uiThread = Nothing
 
         'Remove all refrences to any contols.
+        For Each oldControl As Control In Me.Controls.Cast(Of Control)().ToArray()
+            oldControl.Dispose()
+        Next
         Me.Controls.Clear()
         InitializeComponent()
 

@@ -12,7 +12,9 @@ Public Class LanguageTests
     <Fact>
     Public Sub TheChosenLanguageRebuildsTheFormAndIsRestoredAtTheNextStart()
         Dim frm As frmMain = StartForm()
+        Dim oldLabel As Windows.Forms.Label = frm.lblRpm
         frm.DanishToolStripMenuItem.PerformClick()
+        Assert.True(oldLabel.IsDisposed)
         Assert.Equal("Filer", frm.FileToolStripMenuItem.Text)
         Assert.Equal("ECO motoromdrejninger (o/min)", frm.lblRpm.Text)
         Assert.Equal("ingen", frm.cmb_0xDE.Items(0))
