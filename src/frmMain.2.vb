@@ -67,8 +67,9 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ComPortToolStripComboBox_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComPortToolStripComboBox.LostFocus, ComPortToolStripComboBox.DropDownClosed
-        ' In automatic mode a manual port choice is not saved.
-        If AutomaticComPortDetectionToolStripMenuItem.CheckState = CheckState.Checked Then
+        ' In automatic mode a manual port choice is not saved, and with no port chosen there is
+        ' nothing to save.
+        If AutomaticComPortDetectionToolStripMenuItem.CheckState = CheckState.Checked OrElse ComPortToolStripComboBox.SelectedItem Is Nothing Then
             Exit Sub
         End If
 
@@ -227,10 +228,11 @@ Partial Public Class frmMain
         Try
             ' The unit takes engine speed in quarter-rpm steps as a 16-bit value, high byte first.
             ' Example: 1500 rpm gives 6000 = "1770", stored as 0x17 then 0x70. Val reads
-            ' non-numeric text as 0. If the conversion throws, the sub exits and all stored bytes
-            ' stay as they were.
+            ' non-numeric text as 0. If the conversion throws, as it does for an rpm outside 0 to
+            ' 16383, which does not fit in 16 bits, the sub exits and all stored bytes stay as
+            ' they were.
             tmpValue = CInt(Val(sender.Text) * 4)
-            sHexVal = tmpValue.ToString("x4")
+            sHexVal = CUShort(tmpValue).ToString("x4")
 
 
         Catch ex As Exception

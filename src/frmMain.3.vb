@@ -354,9 +354,9 @@ Partial Public Class frmMain
         Else
             unit = "255"
         End If
-        ' The Text is converted to a number for this comparison. Unlike the other fields, 0 is
-        ' rejected here because the lower bound is 1.
-        If sender.Text < 1 Or sender.Text > unit Then
+        ' The Text is converted to a number for this comparison, so text that is not a number is
+        ' marked first. Unlike the other fields, 0 is rejected here because the lower bound is 1.
+        If Not IsNumeric(sender.Text) OrElse (sender.Text < 1 Or sender.Text > unit) Then
             Dim txt As String = ""
             sysLanguage = System.Threading.Thread.CurrentThread.CurrentUICulture.Name
             If sysLanguage = "da-DK" Then
@@ -482,9 +482,10 @@ Partial Public Class frmMain
 
     Private Sub txtStartupCancel_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtStartupCancel.Validating
         If checkEmptyField(sender) Then Exit Sub
-        ' The Text is converted to a number for the comparison. This is the limit in the entered
-        ' units, before the mph conversion that happens in txtDelay_TextChanged.
-        If txtStartupCancel.Text < 0 Or txtStartupCancel.Text > 255 Then
+        ' The Text is converted to a number for the comparison, so text that is not a number is
+        ' marked first. This is the limit in the entered units, before the mph conversion that
+        ' happens in txtDelay_TextChanged.
+        If Not IsNumeric(txtStartupCancel.Text) OrElse (txtStartupCancel.Text < 0 Or txtStartupCancel.Text > 255) Then
             Dim txt As String = ""
             sysLanguage = System.Threading.Thread.CurrentThread.CurrentUICulture.Name
             If sysLanguage = "da-DK" Then
@@ -500,7 +501,7 @@ Partial Public Class frmMain
 
     Private Sub txtStartupAcc_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtStartupAcc.Validating
         If checkEmptyField(sender) Then Exit Sub
-        If txtStartupAcc.Text < 0 Or txtStartupAcc.Text > 100 Then
+        If Not IsNumeric(txtStartupAcc.Text) OrElse (txtStartupAcc.Text < 0 Or txtStartupAcc.Text > 100) Then
             Dim txt As String = ""
             sysLanguage = System.Threading.Thread.CurrentThread.CurrentUICulture.Name
             If sysLanguage = "da-DK" Then
@@ -517,8 +518,8 @@ Partial Public Class frmMain
     Private Sub txtPto1_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPto1.Validating, txtPto2.Validating, txtPto3.Validating, txtPto4.Validating, txtPto5.Validating, txtPto6.Validating, txtPto7.Validating, txtPto8.Validating
         If checkEmptyField(sender) Then Exit Sub
         ' 0 to 255 matches what CByte in txtPto1_TextChanged accepts. A value in this range is
-        ' stored, while one outside it keeps the previous byte.
-        If sender.Text < 0 Or sender.Text > 255 Then
+        ' stored, while one outside it, or text that is not a number, keeps the previous byte.
+        If Not IsNumeric(sender.Text) OrElse (sender.Text < 0 Or sender.Text > 255) Then
             Dim txt As String = ""
             sysLanguage = System.Threading.Thread.CurrentThread.CurrentUICulture.Name
             If sysLanguage = "da-DK" Then

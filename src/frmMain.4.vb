@@ -7,8 +7,9 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        ' The text is compared as a number, and the allowed range is 0 to 4 inclusive.
-        If sender.Text < 0 Or sender.Text > 4 Then
+        ' The text is compared as a number, and the allowed range is 0 to 4 inclusive. Text that
+        ' is not a number is marked too.
+        If Not IsNumeric(sender.Text) OrElse (sender.Text < 0 Or sender.Text > 4) Then
             Dim errstr As String = ""
 
             sysLanguage = System.Threading.Thread.CurrentThread.CurrentUICulture.Name

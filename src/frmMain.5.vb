@@ -272,49 +272,65 @@ Partial Public Class frmMain
         txtTPto3.Text = Math.Round(TEMPC * (0.016))
         txtTPto4.Text = Math.Round(TEMPD * (0.016))
 
-        ' A set bit ticks its box, but a clear bit never unticks it. A box ticked by an earlier
-        ' read stays ticked.
+        ' A set bit ticks its box and a clear bit unticks it, so no box keeps an earlier read's
+        ' tick.
         tmp = ((PtoPWM) And &H1) >> 0
 
         If tmp = 1 Then
             chkPto1.Checked = True
+        Else
+            chkPto1.Checked = False
         End If
 
         tmp = ((PtoPWM) And &H2) >> 1
 
         If tmp = 1 Then
             chkPto2.Checked = True
+        Else
+            chkPto2.Checked = False
         End If
 
         tmp = ((PtoPWM) And &H4) >> 2
 
         If tmp = 1 Then
             chkPto3.Checked = True
+        Else
+            chkPto3.Checked = False
         End If
 
         tmp = ((PtoPWM) And &H8) >> 3
 
         If tmp = 1 Then
             chkPto4.Checked = True
+        Else
+            chkPto4.Checked = False
         End If
         tmp = ((PtoPWM) And &H10) >> 4
 
         If tmp = 1 Then
             chkPto5.Checked = True
+        Else
+            chkPto5.Checked = False
         End If
         tmp = ((PtoPWM) And &H20) >> 5
 
         If tmp = 1 Then
             chkPto6.Checked = True
+        Else
+            chkPto6.Checked = False
         End If
         tmp = ((PtoPWM) And &H40) >> 6
         If tmp = 1 Then
             chkPto7.Checked = True
+        Else
+            chkPto7.Checked = False
         End If
 
         tmp = ((PtoPWM) And &H80) >> 7
         If tmp = 1 Then
             chkPto8.Checked = True
+        Else
+            chkPto8.Checked = False
         End If
 
         ' One-hot value: bit n selects index n. Zero, or more than one bit, leaves the previous

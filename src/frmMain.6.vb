@@ -83,9 +83,10 @@ Partial Public Class frmMain
                     MsgBox("No USB COM port found.", MsgBoxStyle.Exclamation, "Warning")
                 End If
 
-                ' This throws if the list is empty. That can happen when the WMI query failed and
-                ' the list was cleared above.
-                ComPortToolStripComboBox.SelectedIndex = 0
+                ' The list is empty when the WMI query failed after it was cleared above.
+                If ComPortToolStripComboBox.Items.Count > 0 Then
+                    ComPortToolStripComboBox.SelectedIndex = 0
+                End If
 
             End If
         Else

@@ -27,6 +27,8 @@ Public Class ComPortTests
             Assert.Equal(TestUnit.Port, Setting("Com"))
 
             frm.ComPortToolStripComboBox.SelectedIndex = -1
+            Raise(frm.ComPortToolStripComboBox, "OnDropDownClosed", EventArgs.Empty)
+            Assert.Equal(TestUnit.Port, Setting("Com"))
             frm.OpdaterComportListeToolStripMenuItem.PerformClick()
             Assert.Equal(TestUnit.Port, frm.ComPortToolStripComboBox.SelectedItem)
             frm = StartForm(clearSettings:=False)

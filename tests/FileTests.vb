@@ -7,9 +7,11 @@ Public Class FileTests
     <Fact>
     Public Sub OpeningA200ByteFileFillsTheFormAndThePartNumberComesFromItsName()
         Dim frm As frmMain = StartForm()
+        frm.chkPto1.Checked = True
         frm.getConfigFile(TestUnit.WriteEco("1700123.eco", "x200ECO", 200))
 
         TestUnit.AssertFormShowsMemory(frm)
+        Assert.False(frm.chkPto1.Checked)
         Assert.Equal("1700123", frm.lblPartnumberResult.Text)
         Assert.Equal(0, frm.DataRecivedLPSString(19))
         Assert.True(frm.SaveFileAsToolStripMenuItem.Enabled)

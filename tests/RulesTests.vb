@@ -26,6 +26,8 @@ Public Class RulesTests
 
         frm.txtRpmAux2.Text = "1234"
         Assert.Equal(1234, Data.getRPM(frm.DataRecivedLPSString(130).ToString("x2"), frm.DataRecivedLPSString(131).ToString("x2")))
+        frm.txtRpmAux2.Text = "16384"
+        Assert.Equal(1234, Data.getRPM(frm.DataRecivedLPSString(130).ToString("x2"), frm.DataRecivedLPSString(131).ToString("x2")))
     End Sub
 
     Private Shared Function Refused(ByVal control As Control, ByVal key As Char) As Boolean
@@ -57,7 +59,8 @@ Public Class RulesTests
                      (frm.txtCutOffSpeed, "0", True), (frm.txtCutOffSpeed, "255", False), (frm.txtCutOffSpeed, "256", True),
                      (frm.txtDelay, "21", True), (frm.txtDelay, "20", False), (frm.txtStartupAcc, "101", True),
                      (frm.txtStartupCancel, "255", False), (frm.txtEngineLoadMin, "80", True), (frm.txtEngineLoadMin, "79", False),
-                     (frm.txtMaxKmh2, "100", True), (frm.txtMaxKmh2, "99", False)}
+                     (frm.txtMaxKmh2, "100", True), (frm.txtMaxKmh2, "99", False), (frm.txtCutOffSpeed, "x", True),
+                     (frm.txtStartupCancel, "x", True), (frm.txtStartupAcc, "x", True), (frm.txtPto1, "x", True), (frm.txtTPto1, "x", True)}
 
         For Each c In cases
             c.Item1.Text = c.Item2
