@@ -59,6 +59,7 @@ Partial Public Class frmMain
         If AutomaticComPortDetectionToolStripMenuItem.CheckState = CheckState.Checked Then
             regKey.SetValue("AutComDect", "1")
         End If
+        regKey.Close()
 
         ConnectToolStripMenuItem.Enabled = False
 
@@ -81,6 +82,7 @@ Partial Public Class frmMain
         regKey = CurrentUser.OpenSubKey("Software\LP\ECEDSM", True)
 
         regKey.SetValue("Com", comStr)
+        regKey.Close()
 
     End Sub
 
@@ -96,6 +98,7 @@ Partial Public Class frmMain
         regKey = CurrentUser.OpenSubKey("Software\LP\ECEDSM", True)
         ' Falls back to an empty string when LastDir is absent.
         lastDir = CStr(regKey.GetValue("LastDir", lastDir))
+        regKey.Close()
 
         sysLanguage = CurrentThread.CurrentUICulture.Name
 
@@ -122,6 +125,7 @@ Partial Public Class frmMain
 
                 regKey = CurrentUser.OpenSubKey("Software\LP\ECEDSM", True)
                 regKey.SetValue("LastDir", fInfo.DirectoryName)
+                regKey.Close()
             Catch ex As Exception
                 MessageBox.Show("Cannot read file from disk. " & "Original error: " & ex.Message)
             Finally
@@ -202,6 +206,7 @@ Partial Public Class frmMain
 
         regKey = CurrentUser.OpenSubKey("Software\LP\ECEDSM", True)
         lastDir = CStr(regKey.GetValue("LastDir", lastDir))
+        regKey.Close()
 
         sfd.InitialDirectory = lastDir
 

@@ -246,8 +246,8 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Reads whatever is buffered in a single call. A read of exactly 200 bytes is taken as a
-    ''' complete block; any other count is rejected.
+    ''' Reads whatever is buffered, up to the size of its buffer, in a single call. A read of
+    ''' exactly 200 bytes is taken as a complete block; any other count is rejected.
     ''' </summary>
     Public Sub rxSub()
         Dim ECO_dataset_rx(250) As Byte
@@ -258,7 +258,7 @@ Partial Public Class frmMain
         End If
 
         BytesRead = SerialPort.BytesToRead
-        Dim size As Integer = SerialPort.Read(ECO_dataset_rx, 0, BytesRead)
+        Dim size As Integer = SerialPort.Read(ECO_dataset_rx, 0, Math.Min(BytesRead, ECO_dataset_rx.Length))
 
 
         If size = 200 Then

@@ -414,6 +414,7 @@ Partial Public Class frmMain
         ' missing key throws here instead of showing the port message.
         k = My.Computer.Registry.CurrentUser.OpenSubKey("Software\LP\ECEDSM", False)
         value = k.GetValue("Settings")
+        k.Close()
         REGbaudrate = value
         comPort = ""
 
@@ -517,6 +518,7 @@ Partial Public Class frmMain
             ConnectToolStripMenuItem.Enabled = True
 
             SerialPort.Close()
+            k.Close()
             Exit Sub
 
         End If
@@ -540,6 +542,7 @@ Partial Public Class frmMain
             TimerRXTX.Enabled = True
 
         End If
+        k.Close()
     End Sub
 
     Private Sub TimerRXTX_Tick(sender As Object, e As EventArgs) Handles TimerRXTX.Tick

@@ -103,6 +103,7 @@ Partial Public Class frmMain
             ' initReg and ComPortToolStripComboBox_LostFocus write "Com". Mono's registry value
             ' names are case-sensitive, so it is read under that same name.
             ComPortToolStripComboBox.SelectedItem = SetKey.GetValue("Com")
+            SetKey.Close()
 
             If ComPortToolStripComboBox.SelectedItem = "" AndAlso ComPortToolStripComboBox.Items.Count > 0 Then
                 ComPortToolStripComboBox.SelectedIndex = 0
@@ -127,9 +128,10 @@ Partial Public Class frmMain
             regValues = SetKey.GetValue("Dummy")
         Catch ex As Exception
             SetKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software", True)
-            SetKey.CreateSubKey("LP")
+            SetKey.CreateSubKey("LP").Close()
         End Try
 
+        SetKey.Close()
         SetKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\LP\ECEDSM", True)
 
         Try
@@ -138,7 +140,8 @@ Partial Public Class frmMain
             regValues = SetKey.GetValue("Company", "Contoso / Fabrikam A/S")
         Catch ex As Exception
             SetKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\LP", True)
-            SetKey.CreateSubKey("ECEDSM")
+            SetKey.CreateSubKey("ECEDSM").Close()
+            SetKey.Close()
             SetKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\LP\ECEDSM", True)
             SetKey.SetValue("Company", "Contoso · Fabrikam A/S")
             SetKey.SetValue("Com", "COM1")
@@ -165,6 +168,7 @@ Partial Public Class frmMain
 
         End Select
 
+        SetKey.Close()
         SetKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\LP\ECEDSM", True)
 
         ' A missing Units value reads as "", which this replaces with "Metric".
@@ -226,6 +230,7 @@ Partial Public Class frmMain
             oldControl.Dispose()
         Next
         Me.Controls.Clear()
+        components.Dispose()
         InitializeComponent()
 
         setLanguageCheck()
@@ -312,6 +317,7 @@ Partial Public Class frmMain
                 key.SetValue("Language", "German")
             End If
         End If
+        key.Close()
 
     End Sub
 
@@ -333,6 +339,7 @@ Partial Public Class frmMain
         Else
             key.SetValue("Settings", "2400")
         End If
+        key.Close()
 
     End Sub
 
@@ -420,6 +427,7 @@ Partial Public Class frmMain
 
 
         End If
+        key.Close()
 
     End Sub
 
