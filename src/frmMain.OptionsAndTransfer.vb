@@ -109,15 +109,15 @@ Partial Public Class frmMain
     ''' delay, bit 4 startup, bit 5 J1939. Bits 6 and 7 are never touched here.
     ''' </summary>
     Private Sub chkActivateAux1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkActivateAux1.CheckedChanged
-        Dim dummy1 As String
-        dummy1 = DataRecivedLPSString(125)
+        Dim optionSwitches As String
+        optionSwitches = DataRecivedLPSString(125)
         ' The bit is flipped only when it disagrees with the box. Setting the box from a freshly
         ' read block therefore leaves the byte as it is. For example, 0x05 with Aux1 unchecked has
         ' bit 0 set, so XOR 1 gives 0x04.
-        Dim dummy2 As String = Me.DataRecivedLPSString(125) And 1
+        Dim optionBit As String = Me.DataRecivedLPSString(125) And 1
 
-        If (dummy2 = 0 And chkActivateAux1.Checked = True) Or (dummy2 = 1 And chkActivateAux1.Checked = False) Then
-            DataRecivedLPSString(125) = dummy1 Xor 1
+        If (optionBit = 0 And chkActivateAux1.Checked = True) Or (optionBit = 1 And chkActivateAux1.Checked = False) Then
+            DataRecivedLPSString(125) = optionSwitches Xor 1
         End If
 
         ' The Aux1 fields can only be edited while the output is active.
@@ -145,14 +145,14 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub chkActivateAux2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkActivateAux2.CheckedChanged
-        Dim dummy1 As String
-        dummy1 = DataRecivedLPSString(125)
+        Dim optionSwitches As String
+        optionSwitches = DataRecivedLPSString(125)
         ' Shifting the bit down lets it be compared with 0 or 1, like the bit 0 test used for
         ' Aux1.
-        Dim dummy2 As String = (Me.DataRecivedLPSString(125) And 2) >> 1
+        Dim optionBit As String = (Me.DataRecivedLPSString(125) And 2) >> 1
 
-        If (dummy2 = 0 And chkActivateAux2.Checked = True) Or (dummy2 = 1 And chkActivateAux2.Checked = False) Then
-            DataRecivedLPSString(125) = dummy1 Xor 2
+        If (optionBit = 0 And chkActivateAux2.Checked = True) Or (optionBit = 1 And chkActivateAux2.Checked = False) Then
+            DataRecivedLPSString(125) = optionSwitches Xor 2
         End If
 
         If chkActivateAux2.Checked = True Then
@@ -179,12 +179,12 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub chkAutGear_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAutGear.CheckedChanged
-        Dim dummy1 As String
-        dummy1 = DataRecivedLPSString(125)
-        Dim dummy2 As String = (Me.DataRecivedLPSString(125) And 4) >> 2
+        Dim optionSwitches As String
+        optionSwitches = DataRecivedLPSString(125)
+        Dim optionBit As String = (Me.DataRecivedLPSString(125) And 4) >> 2
 
-        If (dummy2 = 0 And chkAutGear.Checked = True) Or (dummy2 = 1 And chkAutGear.Checked = False) Then
-            DataRecivedLPSString(125) = dummy1 Xor 4
+        If (optionBit = 0 And chkAutGear.Checked = True) Or (optionBit = 1 And chkAutGear.Checked = False) Then
+            DataRecivedLPSString(125) = optionSwitches Xor 4
         End If
 
         ' Automatic gear drives the Aux1 box. Its CheckedChanged handler then updates bit 0 and
@@ -197,22 +197,22 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub chkDelay_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDelay.CheckedChanged
-        Dim dummy1 As String
-        dummy1 = DataRecivedLPSString(125)
-        Dim dummy2 As String = (Me.DataRecivedLPSString(125) And 8) >> 3
+        Dim optionSwitches As String
+        optionSwitches = DataRecivedLPSString(125)
+        Dim optionBit As String = (Me.DataRecivedLPSString(125) And 8) >> 3
 
-        If (dummy2 = 0 And chkDelay.Checked = True) Or (dummy2 = 1 And chkDelay.Checked = False) Then
-            DataRecivedLPSString(125) = dummy1 Xor 8
+        If (optionBit = 0 And chkDelay.Checked = True) Or (optionBit = 1 And chkDelay.Checked = False) Then
+            DataRecivedLPSString(125) = optionSwitches Xor 8
         End If
     End Sub
 
     Private Sub chkStartup_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkStartup.CheckedChanged
-        Dim dummy1 As String
-        dummy1 = DataRecivedLPSString(125)
-        Dim dummy2 As String = (Me.DataRecivedLPSString(125) And 16) >> 4
+        Dim optionSwitches As String
+        optionSwitches = DataRecivedLPSString(125)
+        Dim optionBit As String = (Me.DataRecivedLPSString(125) And 16) >> 4
 
-        If (dummy2 = 0 And chkStartup.Checked = True) Or (dummy2 = 1 And chkStartup.Checked = False) Then
-            DataRecivedLPSString(125) = dummy1 Xor 16
+        If (optionBit = 0 And chkStartup.Checked = True) Or (optionBit = 1 And chkStartup.Checked = False) Then
+            DataRecivedLPSString(125) = optionSwitches Xor 16
         End If
 
         ' The RPM offset, cancel and acceleration fields only apply while startup is enabled.
@@ -236,12 +236,12 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub chkJ1939_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkJ1939.CheckedChanged
-        Dim dummy1 As String
-        dummy1 = DataRecivedLPSString(125)
-        Dim dummy2 As String = (Me.DataRecivedLPSString(125) And &H20) >> 5
+        Dim optionSwitches As String
+        optionSwitches = DataRecivedLPSString(125)
+        Dim optionBit As String = (Me.DataRecivedLPSString(125) And &H20) >> 5
 
-        If (dummy2 = 0 And chkJ1939.Checked = True) Or (dummy2 = 1 And chkJ1939.Checked = False) Then
-            DataRecivedLPSString(125) = dummy1 Xor &H20
+        If (optionBit = 0 And chkJ1939.Checked = True) Or (optionBit = 1 And chkJ1939.Checked = False) Then
+            DataRecivedLPSString(125) = optionSwitches Xor &H20
         End If
     End Sub
 

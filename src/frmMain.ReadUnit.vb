@@ -7,7 +7,7 @@ Partial Public Class frmMain
     Public Sub rxData()
 #Region "Combine1 unit 510094 chanded in parameter 80 to a byte"
 
-        Dim tmp As Byte
+        Dim ptoBit As Byte
         Dim k As Integer = 0
 #End Region
 
@@ -124,15 +124,15 @@ Partial Public Class frmMain
         txtPtoRpm.Text = Data.getRPM(PtoRPMByte1, PtoRPMByte2)
 
         'new solution to get max output
-        Dim test As Double
-        test = Math.Round(CInt("&H" & LowIdleSpeed & TPS_Low) * (0.00122), 2)
+        Dim maxIdleTorque As Double
+        maxIdleTorque = Math.Round(CInt("&H" & LowIdleSpeed & TPS_Low) * (0.00122), 2)
 
 #Region "Tje Change"
         ' Both pairs are joined high byte first into one 16-bit hex value and scaled by 0.00122 to
         ' two decimals. Example: "01"&"f4" = 500 gives 0.61, and "03"&"e8" = 1000 gives 1.22, so
         ' 0.61 / 0.0122 makes MinProcent 50. A divisor pair below 5 rounds to 0.00, which makes
         ' the result infinite or NaN.
-        MinProcent = Math.Ceiling(test / (Math.Round(CInt("&H" & OverrunInterval & RampRate) * (0.00122), 2) / 100.0))
+        MinProcent = Math.Ceiling(maxIdleTorque / (Math.Round(CInt("&H" & OverrunInterval & RampRate) * (0.00122), 2) / 100.0))
 
 #End Region
 
@@ -230,30 +230,30 @@ Partial Public Class frmMain
 
         'UNIT ID AND SERVICE PARTNO.
 
-        Dim temp As String
+        Dim vehicleType As String
 
         ' The parts use "x1", so a byte below 16 adds one hex digit and a larger byte adds two.
         ' The joined text is read as one hex number and kept as decimal text. Example: 0x0A, 0x03,
         ' 0x0F, 0x02 join to "a3f2", which is 41970.
-        temp = CInt("&H" & BandWidth & ECOHighSet & ECOLowSet & TPS_High)
+        vehicleType = CInt("&H" & BandWidth & ECOHighSet & ECOLowSet & TPS_High)
 
         ' Left-pads the decimal to four digits, so 7 becomes "0007". Only one of these checks can
         ' match, and text already four or more digits long is left as it is.
-        If temp.Length = 1 Then
-            temp = "000" & temp
+        If vehicleType.Length = 1 Then
+            vehicleType = "000" & vehicleType
         End If
 
-        If temp.Length = 2 Then
-            temp = "00" & temp
+        If vehicleType.Length = 2 Then
+            vehicleType = "00" & vehicleType
         End If
 
-        If temp.Length = 3 Then
-            temp = "0" & temp
+        If vehicleType.Length = 3 Then
+            vehicleType = "0" & vehicleType
 
         End If
 
         ' UserCode is decimal text, so byte 12 followed by "0007" shows as "120007".
-        lblPartnumberResult.Text = UserCode & temp
+        lblPartnumberResult.Text = UserCode & vehicleType
 
         'PTO SPEED PRESETS
 
@@ -274,60 +274,60 @@ Partial Public Class frmMain
 
         ' A set bit ticks its box and a clear bit unticks it, so no box keeps an earlier read's
         ' tick.
-        tmp = ((PtoPWM) And &H1) >> 0
+        ptoBit = ((PtoPWM) And &H1) >> 0
 
-        If tmp = 1 Then
+        If ptoBit = 1 Then
             chkPto1.Checked = True
         Else
             chkPto1.Checked = False
         End If
 
-        tmp = ((PtoPWM) And &H2) >> 1
+        ptoBit = ((PtoPWM) And &H2) >> 1
 
-        If tmp = 1 Then
+        If ptoBit = 1 Then
             chkPto2.Checked = True
         Else
             chkPto2.Checked = False
         End If
 
-        tmp = ((PtoPWM) And &H4) >> 2
+        ptoBit = ((PtoPWM) And &H4) >> 2
 
-        If tmp = 1 Then
+        If ptoBit = 1 Then
             chkPto3.Checked = True
         Else
             chkPto3.Checked = False
         End If
 
-        tmp = ((PtoPWM) And &H8) >> 3
+        ptoBit = ((PtoPWM) And &H8) >> 3
 
-        If tmp = 1 Then
+        If ptoBit = 1 Then
             chkPto4.Checked = True
         Else
             chkPto4.Checked = False
         End If
-        tmp = ((PtoPWM) And &H10) >> 4
+        ptoBit = ((PtoPWM) And &H10) >> 4
 
-        If tmp = 1 Then
+        If ptoBit = 1 Then
             chkPto5.Checked = True
         Else
             chkPto5.Checked = False
         End If
-        tmp = ((PtoPWM) And &H20) >> 5
+        ptoBit = ((PtoPWM) And &H20) >> 5
 
-        If tmp = 1 Then
+        If ptoBit = 1 Then
             chkPto6.Checked = True
         Else
             chkPto6.Checked = False
         End If
-        tmp = ((PtoPWM) And &H40) >> 6
-        If tmp = 1 Then
+        ptoBit = ((PtoPWM) And &H40) >> 6
+        If ptoBit = 1 Then
             chkPto7.Checked = True
         Else
             chkPto7.Checked = False
         End If
 
-        tmp = ((PtoPWM) And &H80) >> 7
-        If tmp = 1 Then
+        ptoBit = ((PtoPWM) And &H80) >> 7
+        If ptoBit = 1 Then
             chkPto8.Checked = True
         Else
             chkPto8.Checked = False

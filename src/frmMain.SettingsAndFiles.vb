@@ -15,8 +15,8 @@ Partial Public Class frmMain
         ' In automatic mode the list holds full WMI device names, not bare port names.
         If Me.AutomaticComPortDetectionToolStripMenuItem.CheckState = CheckState.Checked Then
 
-            Dim COMPort As Integer
-            COMPort = 0
+            Dim portCount As Integer
+            portCount = 0
             Dim ComPortName As String
             Try
 
@@ -33,7 +33,7 @@ Partial Public Class frmMain
                         ' and the empty Catch skips it.
                         If device("Name").Contains("COM") Or device("Name").Contains("/dev/tty") Then
                             ComPortToolStripComboBox.Items.Add(device("Name"))
-                            COMPort = COMPort + 1
+                            portCount = portCount + 1
                         End If
 
                     Catch ex As Exception
@@ -41,7 +41,7 @@ Partial Public Class frmMain
 
                 Next
 
-                If COMPort = 0 Then
+                If portCount = 0 Then
                     sysLanguage = Thread.CurrentThread.CurrentUICulture.Name
                     If sysLanguage = "da" Then
                         MsgBox("Der er ikke fundet nogle COM porte.", MsgBoxStyle.Exclamation, "Advarsel")
@@ -60,13 +60,13 @@ Partial Public Class frmMain
                 MsgBox("An error occurred while querying for WMI data: " & e.Message, MsgBoxStyle.Critical, "Error")
             End Try
 
-            COMPort = 0
-            Dim EC As Integer
-            For EC = 0 To ComPortToolStripComboBox.Items.Count - 1
+            portCount = 0
+            Dim index As Integer
+            For index = 0 To ComPortToolStripComboBox.Items.Count - 1
                 ' The loop does not stop at a match, so the last device name containing "USB" ends
                 ' up selected.
-                If ComPortToolStripComboBox.Items(EC).contains("USB") Then
-                    ComPortToolStripComboBox.SelectedItem = ComPortToolStripComboBox.Items.Item(EC)
+                If ComPortToolStripComboBox.Items(index).contains("USB") Then
+                    ComPortToolStripComboBox.SelectedItem = ComPortToolStripComboBox.Items.Item(index)
                     ConnectToolStripMenuItem.Enabled = True
                 End If
             Next
@@ -183,11 +183,11 @@ Partial Public Class frmMain
 
     Private Sub TimerClose_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerClose.Tick
         'Close serial port
-        Dim erg As Integer
-        Dim shd = CreateObject("WScript.Shell")
+        Dim popupSeconds As Integer
+        Dim scriptShell = CreateObject("WScript.Shell")
         Dim message As String
 
-        erg = 1
+        popupSeconds = 1
 
         sysLanguage = Thread.CurrentThread.CurrentUICulture.Name
 
@@ -210,9 +210,9 @@ Partial Public Class frmMain
             lblMaxOutputProcent.Visible = False
             lblMaxSpeederOutputProcent.Visible = False
             SendDataToolStripMenuItem.Enabled = False
-            ' WScript.Shell Popup dismisses itself after erg seconds (here 1). Type 0 shows only
-            ' an OK button.
-            shd.Popup(message, erg, "Information", 0)
+            ' WScript.Shell Popup dismisses itself after popupSeconds seconds (here 1). Type 0
+            ' shows only an OK button.
+            scriptShell.Popup(message, popupSeconds, "Information", 0)
             ConnectToolStripMenuItem.Enabled = True
         End If
     End Sub
@@ -435,21 +435,21 @@ Partial Public Class frmMain
 
         Dim i As Integer = 0
         Dim iniFile As New ClassIni(filename)
-        Dim ll As Integer = 0
+        Dim lastIndex As Integer = 0
 
         ' Only these two file types load, reading entries 0 to 124 (125 bytes) or 0 to 199 (200
         ' bytes). Any other type returns before the array or the text boxes are touched.
         If iniFile.GetString("type", "type", "") = "x125ECO" Then
-            ll = 124
+            lastIndex = 124
         ElseIf iniFile.GetString("type", "type", "") = "x200ECO" Then
-            ll = 199
+            lastIndex = 199
         Else
             Exit Sub
         End If
 
         'Load settings to EEPROM array
 
-        For i = 0 To ll
+        For i = 0 To lastIndex
             ' An entry that is missing or not a whole number from 0 to 255 makes CByte throw. The
             ' entries before it have already been overwritten by then.
             DataRecivedLPSString(i) = CByte(iniFile.GetString("ECruiseValues", CStr(i), ""))
