@@ -323,7 +323,6 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub txtECOSpeeder_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtECOSpeeder.Validating, txtECOSpeederAux1.Validating, txtECOSpeederAux2.Validating
-        Dim umaxeco As Double = 0
         If checkEmptyField(sender) Then
             Exit Sub
         ElseIf (sender Is txtECOSpeederAux1 Or sender Is txtECOSpeederAux2) AndAlso sender.text = "0" Then

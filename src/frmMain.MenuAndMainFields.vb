@@ -135,8 +135,6 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub SendDataToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendDataToolStripMenuItem.Click
-        Dim ret As Boolean = True
-        Dim serString As String = ""
         sysLanguage = CurrentThread.CurrentUICulture.Name
 
         ' Or evaluates both sides, so allowProgramming() runs even when not connected. Only the
@@ -155,10 +153,6 @@ Partial Public Class frmMain
 
             End Select
 
-            Exit Sub
-        End If
-
-        If ret = False Then
             Exit Sub
         End If
 
@@ -287,7 +281,7 @@ Partial Public Class frmMain
 
             ' Maps the entered percentage linearly between idle and max torque, so 0 gives idle
             ' and 100 gives max. Example: idle 1.00, max 4.00, 50 gives 2.50.
-            tmpDouble = (((maxTorque - maxIdleTorque) / 100.0) * CDbl(Val(sender.Text))) + maxIdleTorque
+            tmpDouble = (((maxTorque - maxIdleTorque) / 100.0) * Val(sender.Text)) + maxIdleTorque
 
             ' Converts to 0.0195 steps, with Int dropping the fraction. Example: 2.50 / 0.0195 =
             ' 128.2, stored as 128. tmpVal is a Byte, so a result above 255 throws and the catch
@@ -315,7 +309,6 @@ Partial Public Class frmMain
         Dim maxTorque As Double
         Dim maxIdleTorque As Double
         Dim tmpDouble As Double = 0
-        Dim ecoSpeed As Int32 = 0
         Dim tmpVal As Byte = 0
 
         Try

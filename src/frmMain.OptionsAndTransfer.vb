@@ -322,12 +322,9 @@ Partial Public Class frmMain
 
 
     Public Sub txSub()
-        Dim crc16b As Integer = 0
         ' Byte 0x5F (95) is set to 170 before every write. The string is converted to a Byte on
         ' assignment.
         DataRecivedLPSString(&H5F) = "170"
-        crc16b = crc16b And &HFF
-        crc16b = (crc16b Xor &HFF) + 1
 
         SerialPort.Open()
         ' The whole array is sent, including every change the checkbox handlers made to bytes 125

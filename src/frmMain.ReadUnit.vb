@@ -8,7 +8,6 @@ Partial Public Class frmMain
 #Region "Combine1 unit 510094 chanded in parameter 80 to a byte"
 
         Dim ptoBit As Byte
-        Dim k As Integer = 0
 #End Region
 
 #Region "Combine2 unit 510094 chanded in the parameter 80 to a byte"
@@ -137,10 +136,6 @@ Partial Public Class frmMain
 #End Region
 
         txtMaxOutput.Text = Data.ECOOutput(MaxOutput)
-
-
-        Dim OverrunRampHex As String = OverrunInterval & RampRate
-        Dim IdleTPSHex As String = LowIdleSpeed & TPS_Low
 
         txtECOSpeeder.Text = Data.ECOOutput(ECOSpeeder)
         txtMaxOutputAux1.Text = Data.ECOOutput(MaxOutputAux1)

@@ -17,7 +17,6 @@ Partial Public Class frmMain
 
             Dim portCount As Integer
             portCount = 0
-            Dim ComPortName As String
             Try
 
                 Dim deviceList As System.Management.ManagementObjectSearcher
@@ -26,7 +25,6 @@ Partial Public Class frmMain
                 Dim device As System.Management.ManagementObject
                 For Each device In deviceList.Get
 
-                    ComPortName = device("Name")
                     Try
                         ' String.Contains is case-sensitive. Under Mono the port names are device
                         ' paths such as /dev/ttyUSB0, not COMn. A device with no Name throws here
@@ -60,7 +58,6 @@ Partial Public Class frmMain
                 MsgBox("An error occurred while querying for WMI data: " & e.Message, MsgBoxStyle.Critical, "Error")
             End Try
 
-            portCount = 0
             Dim index As Integer
             For index = 0 To ComPortToolStripComboBox.Items.Count - 1
                 ' The loop does not stop at a match, so the last device name containing "USB" ends
@@ -499,9 +496,9 @@ Partial Public Class frmMain
 
         'Set display values
 
-        txtRpm.Text = CStr(iniFile.GetString("EcoValues", "EcoRpm", ""))
-        txtEngineLoadMax.Text = CStr(iniFile.GetString("EcoValues", "EcoLoadMax", ""))
-        txtEngineLoadMin.Text = CStr(iniFile.GetString("EcoValues", "EcoLoadMin", ""))
+        txtRpm.Text = iniFile.GetString("EcoValues", "EcoRpm", "")
+        txtEngineLoadMax.Text = iniFile.GetString("EcoValues", "EcoLoadMax", "")
+        txtEngineLoadMin.Text = iniFile.GetString("EcoValues", "EcoLoadMin", "")
 
         ' rxData runs only when allowProgramming agrees.
         If allowProgramming() = True Then
