@@ -16,6 +16,7 @@ Partial Public Class frmMain
     ''' End stops the process at once, so no FormClosing or FormClosed events run.
     ''' </summary>
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+        Me.Dispose()
         End
     End Sub
 
